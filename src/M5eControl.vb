@@ -237,6 +237,35 @@ Public Class M5eControl
         End Get
     End Property
 
+#Region "Constructor"
+
+    ''' <summary>
+    ''' Creates what the worker thread uses. Set ComPort or SerialNumber, then call Start. The reader
+    ''' starts on antenna 1 at the maximum transmit power.
+    ''' </summary>
+    Public Sub New()
+        Me.mEventQueue = New BlockingQueue(Of CtrlEvent)()
+
+        Me.mWriteTagEvent = New ManualResetEvent(False)
+        Me.mKillTagEvent = New ManualResetEvent(False)
+        Me.mPollReaderEvent = New ManualResetEvent(False)
+
+        Me.mReadTagStopped = New AutoResetEvent(False)
+        Me.mWriteTagStopped = New AutoResetEvent(False)
+        Me.mKillTagStopped = New AutoResetEvent(False)
+
+        Me.mProcessTimeOutTimer = New System.Threading.Timer(AddressOf ProcessTimeOutTimerHandler, Nothing, Timeout.Infinite, Timeout.Infinite)
+
+        ' 115200 first: InitializeReader leaves a detected reader at that rate.
+        Me.BaudRateList = New List(Of Integer)({115200, 9600, 19200, 38400, 57600, 230400})
+
+        Me.mWakeupInterval = DEFAULT_WAKEUP_INTERVAL_MS
+        Me.mAntenna = Antennas.Antenna1
+        Me.mTxPower_dBm = MaxTxPower_dBm
+    End Sub
+
+#End Region
+
 #Region "Public Delegates"
 
     Public Delegate Sub ConnectionStatusChangedDelegate(ByVal IsConnected As Boolean)
@@ -987,6 +1016,7 @@ Public Class M5eControl
                     Result = True
                 ElseIf WriteNonSerializedEPC96(T96) Then
                     SaveTIDIdentifier = T96.TagToEncode.TagDataHexString
+                    Result = True
                 Else
                     Result = False
                 End If

@@ -169,6 +169,20 @@ Public Class PrinterControl
 
 #End Region
 
+#Region " Constructors "
+
+    ''' <summary>
+    ''' Creates the printer control for the printer in the configuration. Start() connects to it.
+    ''' </summary>
+    ''' <param name="Config">The printer configuration, with the printer's IP address.</param>
+    Public Sub New(Config As ZebraConfig)
+        mEventQueue = New BlockingQueue(Of CtrlEvent)
+        mConfig = Config
+        SetIPAddress(Config.Address)
+    End Sub
+
+#End Region
+
 #Region " Public Properties "
 
     ''' <summary>

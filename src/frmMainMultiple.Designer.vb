@@ -102,7 +102,7 @@ Partial Class frmMainMultiple
         'gcStatus
         '
         Me.gcStatus.Caption = "Status"
-        Me.gcStatus.FieldName = "gcStatus"
+        Me.gcStatus.FieldName = "Status"
         Me.gcStatus.Name = "gcStatus"
         '
         'TableLayoutPanel1

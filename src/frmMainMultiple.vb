@@ -1,12 +1,12 @@
 Imports System.Text.RegularExpressions
 Imports DevExpress.XtraEditors
 Imports DevExpress.XtraGrid.Views.Grid
-Imports NorthernApex
-Imports NorthernApex.CabineTRACK.AWC
-Imports NorthernApex.CabineTRACK.CWS.Comm
-Imports NorthernApex.Logger
-Imports NorthernApex.RFID.EPCglobal.TDS
-Imports NorthernApex.Threading
+Imports RenleTro
+Imports RenleTro.CabineTRACK.AWC
+Imports RenleTro.CabineTRACK.CWS.Comm
+Imports RenleTro.Logger
+Imports RenleTro.RFID.EPCglobal.TDS
+Imports RenleTro.Threading
 
 Public Class frmMainMultiple
     'MultiPrint RunNumber Regex: a letter, a letter or digit, then 9 digits
@@ -188,8 +188,8 @@ Public Class frmMainMultiple
 
 
     Dim KioskManager As M5eControl
-    Private FormValidator As NorthernApex.Windows.Forms.FormValidator
-    Private FormValidatorMulti As NorthernApex.Windows.Forms.FormValidator
+    Private FormValidator As RenleTro.Windows.Forms.FormValidator
+    Private FormValidatorMulti As RenleTro.Windows.Forms.FormValidator
     Private Printer As PrinterControl
     Private Shift As ShiftManager
     Private _tagManager As TagManager
@@ -213,7 +213,7 @@ Public Class frmMainMultiple
 
 
 #Region "CWS Comm"
-    Private CWSCore As NorthernApex.CabineTRACK.CWS.Comm.CoreClientControl
+    Private CWSCore As RenleTro.CabineTRACK.CWS.Comm.CoreClientControl
 #End Region
 
 
@@ -252,8 +252,8 @@ Public Class frmMainMultiple
     ''' builds the TagManager.
     ''' </summary>
     Shared Sub New()
-        NorthernApex.CabineTRACK.AWC.AWC96Factory.Register()
-        NorthernApex.CabineTRACK.AWC.AWC128Factory.Register()
+        RenleTro.CabineTRACK.AWC.AWC96Factory.Register()
+        RenleTro.CabineTRACK.AWC.AWC128Factory.Register()
     End Sub
     Protected Overrides Sub OnLoad(e As EventArgs)
         MyBase.OnLoad(e)
@@ -264,6 +264,7 @@ Public Class frmMainMultiple
         AppLogger.Add(New FileLogger(LogLevel.Verbose))
         UpdatePrinterStatusBox()
         UpdateCoreStatusBox()
+        UpdateReaderStatusBox()
 
         Dim zConfig As ZebraConfig
         zConfig = New ZebraConfig(App.Configuration.PrinterIPAddress, False)
@@ -297,11 +298,11 @@ Public Class frmMainMultiple
         ' Reported not ready until the printer connection or a print updates the status.
         CWSCore.SetStationStatus(False, False, False)
 
-        FormValidator = New NorthernApex.Windows.Forms.FormValidator
+        FormValidator = New RenleTro.Windows.Forms.FormValidator
         AddHandler FormValidator.ControlValidated, AddressOf FormValidator_ControlValidated
         FormValidator.AddCustom(txtPrintRunNumber, Nothing, AddressOf ValidateRunNumber, True)
 
-        FormValidatorMulti = New NorthernApex.Windows.Forms.FormValidator
+        FormValidatorMulti = New RenleTro.Windows.Forms.FormValidator
         AddHandler FormValidatorMulti.ControlValidated, AddressOf FormValidatorMulti_ControlValidated
         ' A valid manufacturer number starts printing from inside validation. No button press
         ' follows.
@@ -672,7 +673,7 @@ Public Class frmMainMultiple
             If Keyboard.ShowDialog = DialogResult.OK Then
                 ' Only quantities above OrderQty are rejected.
                 If Keyboard.InputAsInt > CurrentRecord.OrderQty Then
-                    NorthernApex.Windows.Forms.BigMessageBox.Show(String.Format("Cannot print more than order qty: {0} <= {1}", Keyboard.InputAsInt, CurrentRecord.OrderQty),
+                    RenleTro.Windows.Forms.BigMessageBox.Show(String.Format("Cannot print more than order qty: {0} <= {1}", Keyboard.InputAsInt, CurrentRecord.OrderQty),
                         "Qty Too High",
                         MessageBoxButtons.OK,
                         MessageBoxIcon.Error,
@@ -890,7 +891,7 @@ Public Class frmMainMultiple
                     End If
                 Else
                     'Not complete
-                    lblPrintingLabels.Text = String.Format("Printing label {0} of {1}...", CurrentPrintRunRecord.SequenceNumber, CurrentPrintRunRecord.PrintedQty + 1, CurrentPrintRunRecord.QtyToPrint)
+                    lblPrintingLabels.Text = String.Format("Printing label {0} of {1}...", CurrentPrintRunRecord.PrintedQty + 1, CurrentPrintRunRecord.QtyToPrint)
                     ' A pause set by btnPrintPause takes effect here. The label already sent still
                     ' completes and is credited, but no further label is queued until Resume calls
                     ' PrintNextLabel.

@@ -45,8 +45,8 @@ Partial Public Class frmOptions
 
             ' Force General panel to be 1st panel on load
             Me.CurrentTabPage = Nothing
-            Me.ChangePanel(Me.btnGeneral)
-            Call ShowHideButtons(Me.btnGeneral)
+            Me.ShowSelectedTabPage(Me.btnGeneral)
+            Call SelectTabButton(Me.btnGeneral)
 
             ' The list holds only readers found during this load. When several match, the last one
             ' added ends up selected. When none match, or the device query fails, the list stays
@@ -76,10 +76,10 @@ Partial Public Class frmOptions
             Next
 
             '--Sets the FormValidator object control to the form to whom it will manage
-            Me.mValidator = New RenleTro.Windows.Forms.FormValidator
-            AddHandler Me.mValidator.MovingFocusToControl, AddressOf Me.mValidator_MovingFocusToControl
+            Me.ctlAC = New RenleTro.Windows.Forms.FormValidator
+            AddHandler Me.ctlAC.MovingFocusToControl, AddressOf Me.mValidator_MovingFocusToControl
 
-            Call PopulateConfigToForm()
+            Call DisplayCompanySettings()
 
         End If
 
@@ -127,14 +127,14 @@ Partial Public Class frmOptions
     Private Sub btnSnapshotTestSqlConnectionString_Click(ByVal b As Object, ByVal e As System.EventArgs) Handles btnSnapshotTestSqlConnectionString.Click
         ' The button stays disabled until the test returns.
         btnSnapshotTestSqlConnectionString.Enabled = False
-        Me.TestSqlConnectionString(Me.GenerateSQLConnectionString())
+        Me.UpdateRG900SerialNumberList(Me.BuildSnapshotConnectionString())
         btnSnapshotTestSqlConnectionString.Enabled = True
     End Sub
 
     Private Sub btnOK_Click(ByVal b As Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        If Me.ValidateForm = True Then
+        If Me.ValidateCompany = True Then
             ' SaveForm runs before DialogResult is set. If saving throws, the dialog stays open.
-            Call SaveForm()
+            Call SaveCompany()
             Me.DialogResult = DialogResult.OK
         End If
     End Sub
@@ -152,7 +152,7 @@ Partial Public Class frmOptions
 
     Public Sub mValidator_MovingFocusToControl(ByVal Ctrl As Control)
         '--Show the child (property) form where the focus is coming from
-        Me.ChangePanel(TryCast(Ctrl.Parent, TabPage), Nothing)
+        Me.ShowSelectedTabPagePart2(TryCast(Ctrl.Parent, TabPage), Nothing)
     End Sub
 
 #End Region
@@ -161,5 +161,6 @@ Partial Public Class frmOptions
     Private mViewOnly As Boolean = False
     Protected mCurrentProcCode As Byte = 0
     Private mCurrentProcName As String = ""
+    Private _TempSnapshotConnectionString As String
 
 End Class

@@ -64,27 +64,27 @@ Partial Public Class frmOptions
 
         If Not ctlAC.IsControlValid(txtCoreEndpointName) Then
             BigMessageBox.Show("Facility must be specified", "Company", MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1, 0)
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpGeneral")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabGeneral")
             txtCoreEndpointName.Select()
             Return False
         ElseIf Not ctlAC.IsControlValid(txtPlantCode) Then
             BigMessageBox.Show("Plant Code must be valid", "Company", MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1, 0)
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpTagData")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabTagData")
             txtPlantCode.Select()
             Return False
         ElseIf Not ctlAC.IsControlValid(txtStationId) Then
             BigMessageBox.Show("Station ID must be valid", "Company", MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1, 0)
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpTagData")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabTagData")
             txtStationId.Select()
             Return False
         ElseIf Not ctlAC.IsControlValid(txtZebraPrinterIPAddress) Then
             BigMessageBox.Show("Zebra Printer IP Address must be valid", "Company", MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1, 0)
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpZebra")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabZebra")
             txtZebraPrinterIPAddress.Select()
             Return False
         ElseIf Not ctlAC.IsControlValid(txtRFIDPower) Then
             BigMessageBox.Show("RF-ID Power must be valid", "Company", MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1, 0)
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpRG900")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabRG900")
             txtRFIDPower.Select()
             Return False
         End If
@@ -93,17 +93,17 @@ Partial Public Class frmOptions
         ' continues. The table name, user and password checks below cannot be overridden.
         If Not ctlAC.IsControlValid(txtSnapShotSQLDataSource) AndAlso MessageBox.Show("Snapshot SQL Server is invalid." & Environment.NewLine & "Data will not be sent to CabinetTRACK.", _
                            "Snapshot", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) <> DialogResult.Yes Then
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpDatabase")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabDatabase")
             txtSnapShotSQLDataSource.Select()
             Return False
         ElseIf Not ctlAC.IsControlValid(txtSnapshotInitialCatalog) AndAlso MessageBox.Show("Snapshot SQL Database name is invalid." & Environment.NewLine & "Data will not be sent to CabinetTRACK.", _
                            "Snapshot", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) <> DialogResult.Yes Then
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpDatabase")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabDatabase")
             txtSnapshotInitialCatalog.Select()
             Return False
         ElseIf Not ctlAC.IsControlValid(txtSnapshotTableName) Then
             MessageBox.Show("Snapshot SQL Table name is invalid.", "Company", MessageBoxButtons.OK, MessageBoxIcon.Hand)
-            tbcPanels.SelectedTab = tbcPanels.TabPages("tpDatabase")
+            tbcPanels.SelectedTab = tbcPanels.TabPages("tabDatabase")
             txtSnapshotTableName.Select()
             Return False
         Else
@@ -111,12 +111,12 @@ Partial Public Class frmOptions
             If cbSnapshotUseSQLLogin.Checked Then
                 If Not ctlAC.IsControlValid(txtSnapshotSQLUser) Then
                     MessageBox.Show("Snapshot SQL User is invalid.", "Company", MessageBoxButtons.OK, MessageBoxIcon.Hand)
-                    tbcPanels.SelectedTab = tbcPanels.TabPages("tpDatabase")
+                    tbcPanels.SelectedTab = tbcPanels.TabPages("tabDatabase")
                     txtSnapshotSQLUser.Select()
                     Return False
                 ElseIf Not ctlAC.IsControlValid(txtSnapshotSQLPassword) Then
                     MessageBox.Show("Snapshot SQL Password is invalid.", "Company", MessageBoxButtons.OK, MessageBoxIcon.Hand)
-                    tbcPanels.SelectedTab = tbcPanels.TabPages("tpDatabase")
+                    tbcPanels.SelectedTab = tbcPanels.TabPages("tabDatabase")
                     txtSnapshotSQLPassword.Select()
                     Return False
                 End If
@@ -126,7 +126,7 @@ Partial Public Class frmOptions
             ' already reset the baseline.
             If _TempSnapshotConnectionString <> BuildSnapshotConnectionString() AndAlso BigMessageBox.Show("Some of the Snapshot parameters have changed." & Environment.NewLine & "Do you wish to save and proceed?", _
                                "Snapshot", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1, 0) <> DialogResult.Yes Then
-                tbcPanels.SelectedTab = tbcPanels.TabPages("tpDatabase")
+                tbcPanels.SelectedTab = tbcPanels.TabPages("tabDatabase")
                 txtSnapShotSQLDataSource.Select()
                 Return False
             End If
@@ -190,16 +190,16 @@ Partial Public Class frmOptions
         If b IsNot Nothing Then
             ' Buttons map to pages by name. The first three characters are replaced with "tp", so
             ' btnZebra selects tpZebra.
-            Dim tp As TabPage = TryCast(FindControl(tbcPanels, "tp" & b.Name.Substring(3)), TabPage)
+            Dim tp As TabPage = TryCast(FindControl(tbcPanels, "tab" & b.Name.Substring(3)), TabPage)
             Me.ShowSelectedTabPagePart2(tp, b)
         End If
     End Sub
 
     Private Sub ShowSelectedTabPagePart2(tp As TabPage, b As System.Windows.Forms.Button)
         ' Reselecting the current page does nothing, so the heading is not rewritten.
-        If tp IsNot Nothing AndAlso Not tp.Equals(_SelectedTab) Then
+        If tp IsNot Nothing AndAlso Not tp.Equals(CurrentTabPage) Then
             Me.tbcPanels.SelectedTab = tp
-            _SelectedTab = tp
+            CurrentTabPage = tp
             If b Is Nothing Then
                 b = GetTabControl(tlpMenu, GetTabButton(tp))
             End If
