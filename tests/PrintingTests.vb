@@ -82,7 +82,8 @@ Public Class PrintingTests
 #Region " Jobs "
     <Fact>
     Public Sub PrintAllPrintsEveryLabelOfTheRunEachWithItsOwnTag()
-        Using f As frmMainMultiple = OpenRun()
+        Dim f As frmMainMultiple = OpenRun()
+        Try
             Dim Before As Integer = LabelCount()
             f.btnPrintAll.PerformClick()
             Assert.True(WaitFor(Function() Complete(f)))
@@ -99,12 +100,15 @@ Public Class PrintingTests
             Assert.False(f.btnPrintPause.Enabled)
             PanelButton(f, DialogResult.OK).PerformClick()
             Assert.Equal("", f.txtPrintRunNumber.Text)
-        End Using
+        Finally
+            f.Close()
+        End Try
     End Sub
 
     <Fact>
     Public Sub PrintNextPrintsOneRecordAndKeepsTheRun()
-        Using f As frmMainMultiple = OpenRun()
+        Dim f As frmMainMultiple = OpenRun()
+        Try
             Dim Before As Integer = LabelCount()
             f.btnPrintNext.PerformClick()
             Assert.True(WaitFor(Function() f.btnPrintNext.Enabled))
@@ -112,23 +116,29 @@ Public Class PrintingTests
             Assert.Equal({2, 0, 0}, Rows(f).Select(Function(r) r.PrintedQty))
             Assert.Equal(RUN, f.txtPrintRunNumber.Text)
             Assert.False(f.pnlPrintStatus.Enabled)
-        End Using
+        Finally
+            f.Close()
+        End Try
     End Sub
 
     <Fact>
     Public Sub ScannedManufacturerNumberPrintsThatRecord()
-        Using f As frmMainMultiple = OpenRun()
+        Dim f As frmMainMultiple = OpenRun()
+        Try
             Dim Before As Integer = LabelCount()
             f.txtMfgNumber.Text = "4001230047"
             Assert.True(WaitFor(Function() f.btnPrintNext.Enabled))
             Assert.Equal({"10234569", "10234569", "10234569"}, Items(LabelsSince(Before)))
             Assert.Equal({0, 0, 3}, Rows(f).Select(Function(r) r.PrintedQty))
-        End Using
+        Finally
+            f.Close()
+        End Try
     End Sub
 
     <Fact>
     Public Sub DoubleClickedRowPrintsTheQuantityEnteredUpToTheOrder()
-        Using f As frmMainMultiple = OpenRun()
+        Dim f As frmMainMultiple = OpenRun()
+        Try
             ' The grid takes double-clicks once a print has returned the window to idle.
             f.btnPrintNext.PerformClick()
             Assert.True(WaitFor(Function() f.btnPrintNext.Enabled))
@@ -139,12 +149,15 @@ Public Class PrintingTests
             WithDialogs(Sub() DoubleClickRow(f, 2), Function(d) Answer(d, "2"))
             Assert.True(WaitFor(Function() Rows(f)(2).PrintedQty = 2 AndAlso f.btnPrintNext.Enabled))
             Assert.Equal({"10234569", "10234569"}, Items(LabelsSince(Before)))
-        End Using
+        Finally
+            f.Close()
+        End Try
     End Sub
 
     <Fact>
     Public Sub PauseHoldsAfterTheLabelInFlightAndResumeGoesOn()
-        Using f As frmMainMultiple = OpenRun()
+        Dim f As frmMainMultiple = OpenRun()
+        Try
             Dim Before As Integer = LabelCount()
             f.btnPrintAll.PerformClick()
             f.btnPrintPause.PerformClick()
@@ -156,12 +169,15 @@ Public Class PrintingTests
             f.btnPrintPause.PerformClick()
             Assert.True(WaitFor(Function() Complete(f)))
             Assert.Equal(6, LabelCount() - Before)
-        End Using
+        Finally
+            f.Close()
+        End Try
     End Sub
 
     <Fact>
     Public Sub CancelStopsAfterTheLabelInFlightAndClearsTheRun()
-        Using f As frmMainMultiple = OpenRun()
+        Dim f As frmMainMultiple = OpenRun()
+        Try
             Dim Before As Integer = LabelCount()
             f.btnPrintAll.PerformClick()
             f.btnPrintCancel.PerformClick()
@@ -169,12 +185,15 @@ Public Class PrintingTests
             Assert.False(f.pnlPrintStatus.Enabled)
             WaitFor(Function() False, 1000)
             Assert.Equal(1, LabelCount() - Before)
-        End Using
+        Finally
+            f.Close()
+        End Try
     End Sub
 
     <Fact>
     Public Sub RepeatedTagShowsEncodingFailedAndRetryPrintsTheNextTag()
-        Using f As frmMainMultiple = OpenRun()
+        Dim f As frmMainMultiple = OpenRun()
+        Try
             f.txtMfgNumber.Text = "4001230046"
             Assert.True(WaitFor(Function() f.btnPrintNext.Enabled))
             ' Serials count up by one per item, so the next tag of this item is the last + 1:
@@ -194,12 +213,15 @@ Public Class PrintingTests
             PanelButton(f, DialogResult.Retry).PerformClick()
             Assert.True(WaitFor(Function() Rows(f)(1).PrintedQty = 1))
             Assert.NotEqual(Repeated, LabelsSince(Before).Single())
-        End Using
+        Finally
+            f.Close()
+        End Try
     End Sub
 
     <Fact>
     Public Sub StoppedPrinterShowsPrinterFailedAndRetryGoesOnOnceItIsBack()
-        Using f As frmMainMultiple = OpenRun()
+        Dim f As frmMainMultiple = OpenRun()
+        Try
             Printer.Stop()
             Try
                 f.btnPrintNext.PerformClick()
@@ -210,30 +232,38 @@ Public Class PrintingTests
             End Try
             PanelButton(f, DialogResult.Retry).PerformClick()
             Assert.True(WaitFor(Function() Rows(f)(0).PrintedQty = 2, 30000))
-        End Using
+        Finally
+            f.Close()
+        End Try
     End Sub
 
     <Fact>
     Public Sub UmiOptionSetsTheUmiBitOfEveryTag()
-        Using f As frmMainMultiple = OpenRun()
+        Dim f As frmMainMultiple = OpenRun()
+        Try
             App.Configuration.LabelTagUMIBitSet = True
             Dim Before As Integer = LabelCount()
             f.btnPrintNext.PerformClick()
             Assert.True(WaitFor(Function() f.btnPrintNext.Enabled))
             Assert.Equal(2, LabelsSince(Before).Count)
             Assert.All(LabelsSince(Before), Sub(h) Assert.StartsWith("3000300833B6DDD93C", h))
-        End Using
+        Finally
+            f.Close()
+        End Try
     End Sub
 
     <Fact>
     Public Sub ZT411PrintsTheRecord()
-        Using f As frmMainMultiple = OpenRun()
+        Dim f As frmMainMultiple = OpenRun()
+        Try
             App.Configuration.PrinterModel = "ZT411"
             Dim Before As Integer = LabelCount()
             f.btnPrintNext.PerformClick()
             Assert.True(WaitFor(Function() f.btnPrintNext.Enabled))
             Assert.Equal({"10234567", "10234567"}, Items(LabelsSince(Before)))
-        End Using
+        Finally
+            f.Close()
+        End Try
     End Sub
 #End Region
 
