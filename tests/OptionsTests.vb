@@ -109,4 +109,31 @@ Public Class OptionsTests
         Assert.Equal(RenleTro.Utility.Security.EncryptStringSHA256("new"), New AppConfiguration().InstalledResourceCode)
     End Sub
 
+    <Fact>
+    Public Sub OkRestartsThePrinterOnANewAddressAndRebuildsTheShiftBox()
+        Dim frm As frmMainMultiple = OpenMainForm()
+        Try
+            Dim Times As TimeSpan() = {New TimeSpan(0, 1, 0), New TimeSpan(0, 2, 0), New TimeSpan(0, 3, 0)}
+            WithDialogs(Sub() frm.mnuOptions.PerformClick(),
+                        Function(f)
+                            Dim Options As frmOptions = TryCast(f, frmOptions)
+                            If Options IsNot Nothing Then
+                                Options.txtZebraPrinterIPAddress.Text = "127.0.0.2"
+                                Options.dtpShift1StartTime.Value = DateTime.Today.Add(Times(0))
+                                Options.dtpShift2StartTime.Value = DateTime.Today.Add(Times(1))
+                                Options.dtpShift3StartTime.Value = DateTime.Today.Add(Times(2))
+                                Options.btnOK.PerformClick()
+                            End If
+                            Return DialogResult.OK
+                        End Function)
+            Dim Shift As New ShiftManager(Times(0), Times(1), Times(2))
+            Assert.Equal(String.Format("{0}-{1}", Shift.CurrentShiftNum, Shift.CurrentStartShiftDateTime), frm.lblCurrentShift.Text)
+            Dim Printer As PrinterControl = CType(GetType(frmMainMultiple).GetField("Printer", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm), PrinterControl)
+            Assert.Equal("127.0.0.2", Printer.PrinterAddress)
+            Assert.True(WaitFor(Function() frm.lblPrinterStatus.Text = "Not Connected"))
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
 End Class
