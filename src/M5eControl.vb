@@ -483,8 +483,9 @@ Public Class M5eControl
     End Sub
 
     Public Sub StartReWriteTag(ByVal TimeOut_ms As Integer, ByVal TagData() As UInt16)
+        Dim WTR As WriteTagRequest = New WriteTagRequest(1, New EPCEncoding(TagData(0), TagData.Skip(1).ToArray()), True, CUShort(TimeOut_ms))
         Me.mProcessTimeOut_ms = TimeOut_ms
-        mEventQueue.Enqueue(New CtrlEvent(CtrlEventId.ReWriteTagStart, TagData))
+        mEventQueue.Enqueue(New CtrlEvent(CtrlEventId.ReWriteTagStart, WTR))
     End Sub
     Public Function StopWriteTagWithWait(Optional ByVal Timeout_ms As Integer = 1500) As Boolean
         Dim SuccessfulStop As Boolean = False

@@ -188,8 +188,8 @@ Partial Public Class frmOptions
 
     Private Sub ShowSelectedTabPage(b As System.Windows.Forms.Button)
         If b IsNot Nothing Then
-            ' Buttons map to pages by name. The first three characters are replaced with "tp", so
-            ' btnZebra selects tpZebra.
+            ' Buttons map to pages by name. The first three characters are replaced with "tab", so
+            ' btnZebra selects tabZebra.
             Dim tp As TabPage = TryCast(FindControl(tbcPanels, "tab" & b.Name.Substring(3)), TabPage)
             Me.ShowSelectedTabPagePart2(tp, b)
         End If

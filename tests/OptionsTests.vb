@@ -81,6 +81,7 @@ Public Class OptionsTests
             frm.txtStationId.Text = "7"
             frm.optZT411.Checked = True
             frm.dtpShift3StartTime.Value = DateTime.Today.Add(New TimeSpan(23, 15, 42))
+            Assert.Equal(RenleTro.RFID.ThingMagic.MercuryComm.SimulatedSerialNumber, frm.cboRG900SerialNumber.Text)
             PressOK(frm)
             Assert.Equal(DialogResult.OK, frm.DialogResult)
         End Using
@@ -89,6 +90,7 @@ Public Class OptionsTests
         Assert.Equal("ZT411", Loaded.PrinterModel)
         Assert.Equal(New TimeSpan(23, 15, 0), Loaded.Shift3StartTime)
         Assert.Equal("127.0.0.1", Loaded.PrinterIPAddress)
+        Assert.Equal(RenleTro.RFID.ThingMagic.MercuryComm.SimulatedSerialNumber, Loaded.RG900_SerialNumber)
     End Sub
 
     <Fact>

@@ -111,6 +111,19 @@ Public Class ReaderTests
     End Sub
 
     <Fact>
+    Public Sub StartReWriteTag_WritesTheNewItemOverTheOld()
+        Dim Tag As New AWC96(1, 48093500, 19, 22, ProcessCodes.Gen2Tag96Bit, "11112222", 5)
+        MercuryComm.AddTagToField(Split(Tag.GetHexStringFull(), TAG_SPACER_STRING)(1), SerialisedTid)
+        Tag.ItemNumber = "55556666"
+
+        mReader.StartReWriteTag(3000, Tag.GetFullData())
+
+        Dim Result = Take(mWrites)
+        Assert.True(Result.Item1, Result.Item2.ErrorMsg)
+        Assert.Equal("55556666", AWC96.TryConvertTagHexToAWC96(ReadField().Single()).ItemNumber)
+    End Sub
+
+    <Fact>
     Public Sub StartKillTag_RemovesTheTag()
         MercuryComm.AddTagToField(BlankEpc, SerialisedTid)
 

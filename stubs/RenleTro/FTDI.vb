@@ -1,6 +1,6 @@
 ' Stand-in for the maker's RenleTro library: the FTDI USB serial driver and its byte stream. GetDeviceList
-' lists the FTDI devices (USB vendor 0403) under /sys/bus/usb/devices; a connection reaches only the
-' simulated reader of ThingMagic.vb (serial number "SIMREADER").
+' lists the simulated reader of ThingMagic.vb (serial number "SIMREADER") as attached, then the FTDI
+' devices (USB vendor 0403) under /sys/bus/usb/devices; a connection reaches only the simulated reader.
 Imports System.IO
 Imports RenleTro.Communications
 
@@ -54,10 +54,10 @@ Namespace FTDI
     Public Class FTDIUSBPort
 
         ''' <summary>
-        ''' Lists the attached FTDI devices from /sys/bus/usb/devices (an empty list when there are none).
+        ''' Lists the simulated reader (ID &H4030401), then the attached FTDI devices from /sys/bus/usb/devices.
         ''' </summary>
         Public Shared Function GetDeviceList(ByRef Devices As List(Of FTDI.DeviceInfo), ByRef Status As FTDI.StatusCode) As Boolean
-            Devices = New List(Of FTDI.DeviceInfo)
+            Devices = New List(Of FTDI.DeviceInfo) From {New FTDI.DeviceInfo With {.ID = &H4030401UI, .SerialNumber = RFID.ThingMagic.MercuryComm.SimulatedSerialNumber}}
             Status = FTDI.StatusCode.FT_OK
             If Not Directory.Exists("/sys/bus/usb/devices") Then Return True
             For Each Dev As String In Directory.GetDirectories("/sys/bus/usb/devices")
