@@ -1200,6 +1200,7 @@ Public Class M5eControl
 
                 ' Verified is set only when the tag read back has the same TID and its full EPC
                 ' equals the requested encoding.
+                Result = False
                 Dim VerifyTag As RFIDTag = TagList(0)
                 If (VerifyTag.TagDataHexString = b.TagToEncode.TagDataHexString) Then
                     If (b.TagData.GetHexStringFull = VerifyTag.FullEPCHexString) Then

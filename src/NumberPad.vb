@@ -27,7 +27,7 @@ Public Class NumberPad
         Set(value As Boolean)
             _AllowNegatives = value
             btnNegative.Visible = value
-            If Data.Contains("-") Then
+            If Data.Contains("-") And Not value Then
                 Data = Data.Replace("-", "")
             End If
         End Set

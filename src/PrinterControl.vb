@@ -160,7 +160,7 @@ Public Class PrinterControl
         Public Overrides Function ToString() As String
             Dim sResult As String = EventId.ToString
             If Data IsNot Nothing Then
-                sResult &= " (" & Data.ToString
+                sResult &= " (" & Data.ToString & ")"
             End If
             Return sResult
         End Function
@@ -211,8 +211,7 @@ Public Class PrinterControl
     Public ReadOnly Property PrinterAddress As String
         Get
             ' The IP address wins whenever it is set, matching the connect order in
-            ' InitializePrinterAsync. SetCommPort does not clear mIPAddress, so setting a port
-            ' after an address has no effect.
+            ' InitializePrinterAsync. SetIPAddress and SetCommPort each clear the other.
             Return If(String.IsNullOrEmpty(mIPAddress), mPortName, mIPAddress)
         End Get
     End Property
@@ -241,6 +240,8 @@ Public Class PrinterControl
     ''' <param name="Handshake">The desired handshaking.</param>
     ''' <returns>True if successfully set, false otherwise.</returns>
     Public Function SetCommPort(PortName As String, BaudRate As Integer, Parity As IO.Ports.Parity, DataBits As Integer, StopBits As IO.Ports.StopBits, Handshake As IO.Ports.Handshake) As Boolean
+        ' Clearing the address makes the serial port the only configured link.
+        mIPAddress = Nothing
         mPortName = PortName
         mBaudRate = BaudRate
         Return True
@@ -402,9 +403,10 @@ Public Class PrinterControl
                 SetState(CtrlState.PrintingLabel)
                 Dim reply As String = Nothing
 
-                ' LabelPrinted is raised whether or not the send succeeded. The state stays
-                ' PrintingLabel after the label is sent.
+                ' LabelPrinted is raised whether or not the send succeeded. The state returns
+                ' to Idle after the label is sent.
                 Dim bResult As Boolean = PrintLabel(TryCast(Evt.Data, String), reply)
+                SetState(CtrlState.Idle)
                 RaiseEvent LabelPrinted(Me, bResult, reply)
 
             Case CtrlEventId.PrintSeparator

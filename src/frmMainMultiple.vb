@@ -203,6 +203,10 @@ Public Class frmMainMultiple
     ''' the grid double-click is ignored.
     ''' </summary>
     Private _printingLevel As PrintingLevel = PrintingLevel.Unknown
+    ''' <summary>
+    ''' True from PrintNextLabel until the printer's result for that label arrives.
+    ''' </summary>
+    Private _labelInFlight As Boolean = False
     Private MultiPrintCSWRecs As List(Of CWSRFIDRecord) = Nothing
     Private _multiPrintRun As MultiPrintRun = Nothing
     ''' <summary>
@@ -349,6 +353,8 @@ Public Class frmMainMultiple
 
     Private Function ValidateMultiMfgNumber(Ctrl As Control) As Boolean
         If String.IsNullOrEmpty(Ctrl.Text) Then Return False
+        ' Refused while a label is in flight, whose result must go to the current record.
+        If _labelInFlight Then Return False
         Dim MfgNumber As String = Ctrl.Text.Trim
         If Regex.IsMatch(MfgNumber, MULTI_MFGNUMBER_REGEX) Then
             ' Matches against the column's displayed text, searching from row 0. DevExpress
@@ -662,7 +668,9 @@ Public Class frmMainMultiple
         If Not _printingLevel = PrintingLevel.Idle Then Exit Sub
         'Get Selected Record
         Dim gvw As GridView = CType(sender, GridView)
-        Dim iRow As Integer = gvw.GetSelectedRows()(0)
+        Dim SelectedRows() As Integer = gvw.GetSelectedRows()
+        If SelectedRows.Length = 0 Then Exit Sub
+        Dim iRow As Integer = SelectedRows(0)
         ' Negative row handles are not data rows.
         If iRow < 0 Then Exit Sub
         Dim FocusedRecord As PrintRunRecord = CType(gvw.GetFocusedRow, PrintRunRecord)
@@ -670,8 +678,9 @@ Public Class frmMainMultiple
         AppLogger.LogMsgUncond(LogLevel.Debug, "Current Record: {0}", {CurrentRecord.ToString})
         Using Keyboard As New frmKeypad
             Keyboard.Caption = String.Format("Enter quantity to print for Manufacturer Num {0}", CurrentRecord.ManufacturerNumber)
-            If Keyboard.ShowDialog = DialogResult.OK Then
-                ' Only quantities above OrderQty are rejected.
+            ' A quantity of 0 prints nothing.
+            If Keyboard.ShowDialog = DialogResult.OK AndAlso Keyboard.InputAsInt > 0 Then
+                ' Quantities above OrderQty are rejected with a message.
                 If Keyboard.InputAsInt > CurrentRecord.OrderQty Then
                     RenleTro.Windows.Forms.BigMessageBox.Show(String.Format("Cannot print more than order qty: {0} <= {1}", Keyboard.InputAsInt, CurrentRecord.OrderQty),
                         "Qty Too High",
@@ -769,7 +778,8 @@ Public Class frmMainMultiple
                 btnPrintPause.Text = "Resume"
             Case PrintingLevel.Paused
                 _printingLevel = PrintingLevel.Printing
-                PrintNextLabel()
+                ' A label still in flight goes on from its result in HandleSuccessfulPrint.
+                If Not _labelInFlight Then PrintNextLabel()
                 btnPrintPause.Text = "Pause"
         End Select
     End Sub
@@ -819,6 +829,7 @@ Public Class frmMainMultiple
 
         AppLogger.LogMsg(LogLevel.Debug, "TagId=" & sTagId)
         AppLogger.LogMsg(LogLevel.Debug, "LabelString=" & LabelString)
+        _labelInFlight = True
         Printer.SendLabelFormat(LabelString)
     End Sub
 
@@ -826,6 +837,7 @@ Public Class frmMainMultiple
     ''' Also handles both failure paths, not just success.
     ''' </summary>
     Private Sub HandleSuccessfulPrint(PrinterAPIReturn As Boolean, ZebraReturn As String)
+        _labelInFlight = False
         ' A False API result or an empty printer return is treated as a printer failure, not an
         ' encoding failure.
         If PrinterAPIReturn = True And Not String.IsNullOrEmpty(ZebraReturn) Then

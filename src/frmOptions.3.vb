@@ -411,10 +411,12 @@ Partial Public Class frmOptions
 
     Private Shared Sub Ping(TargetIP As String)
         Try
-            Dim pingSender As New System.Net.NetworkInformation.Ping
-            ' Spaces around the address are trimmed. An unparsable or unreachable host raises an
-            ' exception, which is caught below.
-            Dim reply As System.Net.NetworkInformation.PingReply = pingSender.Send(TargetIP.Trim, 5000)
+            Dim reply As System.Net.NetworkInformation.PingReply
+            Using pingSender As New System.Net.NetworkInformation.Ping
+                ' Spaces around the address are trimmed. An unparsable or unreachable host raises an
+                ' exception, which is caught below.
+                reply = pingSender.Send(TargetIP.Trim, 5000)
+            End Using
             If reply.Status = System.Net.NetworkInformation.IPStatus.Success Then
                 BigMessageBox.Show("Ping successful", "Ping", _
                            MessageBoxButtons.OK, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1, 0)

@@ -149,6 +149,10 @@ Public Class PrintingTests
             WithDialogs(Sub() DoubleClickRow(f, 2), Function(d) Answer(d, "2"))
             Assert.True(WaitFor(Function() Rows(f)(2).PrintedQty = 2 AndAlso f.btnPrintNext.Enabled))
             Assert.Equal({"10234569", "10234569"}, Items(LabelsSince(Before)))
+            ' A double-click on the grid with no row selected, as on an empty grid, does nothing.
+            f.txtPrintRunNumber.Text = "Z1999999999"
+            f.gvwRunItems.GetType().GetMethod("OnDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.gvwRunItems, Nothing)
+            Assert.Equal(2, LabelCount() - Before)
         Finally
             f.Close()
         End Try
@@ -169,6 +173,33 @@ Public Class PrintingTests
             f.btnPrintPause.PerformClick()
             Assert.True(WaitFor(Function() Complete(f)))
             Assert.Equal(6, LabelCount() - Before)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Pause and Resume, or a scanned manufacturer number, while the first label is in flight
+    ''' start no second label: the run prints as it would without them.
+    ''' </summary>
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub ResumeOrScanWhileALabelIsInFlightSendsNoSecondLabel(Scan As Boolean)
+        Dim f As frmMainMultiple = OpenRun()
+        Try
+            Dim Before As Integer = LabelCount()
+            f.btnPrintAll.PerformClick()
+            If Scan Then
+                f.txtMfgNumber.Text = "4001230047"
+            Else
+                f.btnPrintPause.PerformClick()
+                f.btnPrintPause.PerformClick()
+            End If
+            Assert.True(WaitFor(Function() Complete(f)))
+            WaitFor(Function() False, 1000)
+            Assert.Equal(6, LabelCount() - Before)
+            Assert.Equal({2, 1, 3}, Rows(f).Select(Function(r) r.PrintedQty))
         Finally
             f.Close()
         End Try

@@ -103,6 +103,11 @@ Public Class ProgramTests
                                                   End Function)
             Assert.Equal("12", AfterBackspace)
             Assert.Equal(42, Keypad.InputAsInt)
+            Pad.Data = "-5"
+            Pad.AllowNegatives = True
+            Assert.Equal("-5", Pad.Data)
+            Pad.AllowNegatives = False
+            Assert.Equal("5", Pad.Data)
         End Using
     End Sub
 
