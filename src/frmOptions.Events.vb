@@ -76,10 +76,10 @@ Partial Public Class frmOptions
             Next
 
             '--Sets the FormValidator object control to the form to whom it will manage
-            Me.ctlAC = New RenleTro.Windows.Forms.FormValidator
-            AddHandler Me.ctlAC.MovingFocusToControl, AddressOf Me.mValidator_MovingFocusToControl
+            Me.mValidator = New RenleTro.Windows.Forms.FormValidator
+            AddHandler Me.mValidator.MovingFocusToControl, AddressOf Me.mValidator_MovingFocusToControl
 
-            Call DisplayCompanySettings()
+            Call PopulateConfigToForm()
 
         End If
 
@@ -93,7 +93,7 @@ Partial Public Class frmOptions
     ''' This check has the opposite sense to the one in OnLoad. A password change runs only when
     ''' SearchList returns False.
     ''' </summary>
-    Private Sub btnSetNewPassword_Click(ByVal b As Object, ByVal e As System.EventArgs) Handles btnSetNewPassword.Click
+    Private Sub btnSetNewPassword_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSetNewPassword.Click
 
         If Not RenleTro.Utility.Collections.SearchList(Byte.MaxValue, 80) Then
 
@@ -124,22 +124,22 @@ Partial Public Class frmOptions
 
     End Sub
 
-    Private Sub btnSnapshotTestSqlConnectionString_Click(ByVal b As Object, ByVal e As System.EventArgs) Handles btnSnapshotTestSqlConnectionString.Click
+    Private Sub btnSnapshotTestSqlConnectionString_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSnapshotTestSqlConnectionString.Click
         ' The button stays disabled until the test returns.
         btnSnapshotTestSqlConnectionString.Enabled = False
-        Me.UpdateRG900SerialNumberList(Me.BuildSnapshotConnectionString())
+        Me.TestSqlConnectionString(Me.BuildSnapshotConnectionString())
         btnSnapshotTestSqlConnectionString.Enabled = True
     End Sub
 
-    Private Sub btnOK_Click(ByVal b As Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        If Me.ValidateCompany = True Then
+    Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        If Me.ValidateForm = True Then
             ' SaveForm runs before DialogResult is set. If saving throws, the dialog stays open.
-            Call SaveCompany()
+            Call SaveForm()
             Me.DialogResult = DialogResult.OK
         End If
     End Sub
 
-    Private Sub btnCancel_Click(ByVal b As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         ' This discards unsaved edits on the pages, but not a password change already written.
         Me.DialogResult = DialogResult.Cancel
     End Sub
@@ -152,7 +152,7 @@ Partial Public Class frmOptions
 
     Public Sub mValidator_MovingFocusToControl(ByVal Ctrl As Control)
         '--Show the child (property) form where the focus is coming from
-        Me.ShowSelectedTabPagePart2(TryCast(Ctrl.Parent, TabPage), Nothing)
+        Me.ShowSelectedTabPage(TryCast(Ctrl.Parent, TabPage), Nothing)
     End Sub
 
 #End Region

@@ -7,17 +7,17 @@ Partial Public Class frmOptions
 
 #Region "Company Tab"
 
-    Private Sub DisplayCompanySettings()
-        ctlAC.AddNotBlank(txtCoreEndpointName, App.Configuration.CoreEndpointName)
-        ctlAC.AddNotBlank(txtStationName, App.Configuration.StationName)
+    Private Sub PopulateConfigToForm()
+        mValidator.AddNotBlank(txtCoreEndpointName, App.Configuration.CoreEndpointName)
+        mValidator.AddNotBlank(txtStationName, App.Configuration.StationName)
 
         cbUMILabels.Checked = App.Configuration.LabelTagUMIBitSet
         ' The combo's item order must match the stored filter value, because the index itself is
         ' the value.
         cboFilterValue.SelectedIndex = App.Configuration.AWC96_FilterValue
         txtMfrCode.Text = App.Configuration.AWC96_MfrCode.ToString
-        ctlAC.AddUInteger(txtPlantCode, App.Configuration.AWC96_PlantCode, 1, 31, False, False)
-        ctlAC.AddUInteger(txtStationId, App.Configuration.AWC96_StationId, 1, 31, False, False)
+        mValidator.AddUInteger(txtPlantCode, App.Configuration.AWC96_PlantCode, 1, 31, False, False)
+        mValidator.AddUInteger(txtStationId, App.Configuration.AWC96_StationId, 1, 31, False, False)
         mCurrentProcCode = App.Configuration.AWC96_ProcCode
         Me.UpdateProcCodeDisplay(mCurrentProcCode)
         ' The pickers need a full DateTime, so the stored time is put on today's date. Only
@@ -26,8 +26,8 @@ Partial Public Class frmOptions
         dtpShift2StartTime.Value = DateTime.Now.Date.Add(App.Configuration.Shift2StartTime)
         dtpShift3StartTime.Value = DateTime.Now.Date.Add(App.Configuration.Shift3StartTime)
         cboRG900SerialNumber.SelectedIndex = cboRG900SerialNumber.FindString(App.Configuration.RG900_SerialNumber)
-        ctlAC.AddDouble(txtRFIDPower, App.Configuration.RG900_TxPower_dBm, 5.0, 23.0, 5, False, False)
-        ctlAC.AddIPAddress(txtZebraPrinterIPAddress, App.Configuration.PrinterIPAddress)
+        mValidator.AddDouble(txtRFIDPower, App.Configuration.RG900_TxPower_dBm, 5.0, 23.0, 5, False, False)
+        mValidator.AddIPAddress(txtZebraPrinterIPAddress, App.Configuration.PrinterIPAddress)
         ' A model other than ZT410 or ZT411 leaves both options as the form set them.
         If App.Configuration.PrinterModel = "ZT410" Then
             optZT410.Checked = True
@@ -37,10 +37,10 @@ Partial Public Class frmOptions
             optZT411.Checked = True
         End If
 
-        ctlAC.AddNotBlank(txtSnapShotSQLDataSource, App.Configuration.SQLDataSource)
-        ctlAC.AddNotBlank(txtSnapshotInitialCatalog, App.Configuration.SQLInitialCatalog)
+        mValidator.AddNotBlank(txtSnapShotSQLDataSource, App.Configuration.SQLDataSource)
+        mValidator.AddNotBlank(txtSnapshotInitialCatalog, App.Configuration.SQLInitialCatalog)
         ' Accepts a plain identifier: "Snap_01" passes, while "1Snap" or "dbo.Snap" is rejected.
-        ctlAC.AddCustomRegEx(txtSnapshotTableName, App.Configuration.SQLTableName, "^[A-Za-z_][A-Za-z0-9_]*$", False)
+        mValidator.AddCustomRegEx(txtSnapshotTableName, App.Configuration.SQLTableName, "^[A-Za-z_][A-Za-z0-9_]*$", False)
         ' The checkbox is the inverse of integrated security. When this changes its state,
         ' CheckedChanged registers or removes the user and password entries.
         cbSnapshotUseSQLLogin.Checked = (Not App.Configuration.SQLIntegratedSecurity)
@@ -49,7 +49,7 @@ Partial Public Class frmOptions
         _TempSnapshotConnectionString = BuildSnapshotConnectionString()
     End Sub
 
-    Private Function ValidateCompany() As Boolean
+    Private Function ValidateForm() As Boolean
         ' Shift starts must strictly increase within one day, comparing time of day only. 06:00,
         ' 14:00, 22:00 passes. A third shift starting at 00:00, or two equal times, is rejected.
         If dtpShift1StartTime.Value.TimeOfDay >= dtpShift2StartTime.Value.TimeOfDay Then
@@ -62,27 +62,27 @@ Partial Public Class frmOptions
             Return False
         End If
 
-        If Not ctlAC.IsControlValid(txtCoreEndpointName) Then
+        If Not mValidator.IsControlValid(txtCoreEndpointName) Then
             BigMessageBox.Show("Facility must be specified", "Company", MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1, 0)
             tbcPanels.SelectedTab = tbcPanels.TabPages("tabGeneral")
             txtCoreEndpointName.Select()
             Return False
-        ElseIf Not ctlAC.IsControlValid(txtPlantCode) Then
+        ElseIf Not mValidator.IsControlValid(txtPlantCode) Then
             BigMessageBox.Show("Plant Code must be valid", "Company", MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1, 0)
             tbcPanels.SelectedTab = tbcPanels.TabPages("tabTagData")
             txtPlantCode.Select()
             Return False
-        ElseIf Not ctlAC.IsControlValid(txtStationId) Then
+        ElseIf Not mValidator.IsControlValid(txtStationId) Then
             BigMessageBox.Show("Station ID must be valid", "Company", MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1, 0)
             tbcPanels.SelectedTab = tbcPanels.TabPages("tabTagData")
             txtStationId.Select()
             Return False
-        ElseIf Not ctlAC.IsControlValid(txtZebraPrinterIPAddress) Then
+        ElseIf Not mValidator.IsControlValid(txtZebraPrinterIPAddress) Then
             BigMessageBox.Show("Zebra Printer IP Address must be valid", "Company", MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1, 0)
             tbcPanels.SelectedTab = tbcPanels.TabPages("tabZebra")
             txtZebraPrinterIPAddress.Select()
             Return False
-        ElseIf Not ctlAC.IsControlValid(txtRFIDPower) Then
+        ElseIf Not mValidator.IsControlValid(txtRFIDPower) Then
             BigMessageBox.Show("RF-ID Power must be valid", "Company", MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1, 0)
             tbcPanels.SelectedTab = tbcPanels.TabPages("tabRG900")
             txtRFIDPower.Select()
@@ -91,17 +91,17 @@ Partial Public Class frmOptions
 
         ' Server and database checks can be overridden. Answering Yes accepts an invalid value and
         ' continues. The table name, user and password checks below cannot be overridden.
-        If Not ctlAC.IsControlValid(txtSnapShotSQLDataSource) AndAlso MessageBox.Show("Snapshot SQL Server is invalid." & Environment.NewLine & "Data will not be sent to CabinetTRACK.", _
+        If Not mValidator.IsControlValid(txtSnapShotSQLDataSource) AndAlso MessageBox.Show("Snapshot SQL Server is invalid." & Environment.NewLine & "Data will not be sent to CabinetTRACK.", _
                            "Snapshot", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) <> DialogResult.Yes Then
             tbcPanels.SelectedTab = tbcPanels.TabPages("tabDatabase")
             txtSnapShotSQLDataSource.Select()
             Return False
-        ElseIf Not ctlAC.IsControlValid(txtSnapshotInitialCatalog) AndAlso MessageBox.Show("Snapshot SQL Database name is invalid." & Environment.NewLine & "Data will not be sent to CabinetTRACK.", _
+        ElseIf Not mValidator.IsControlValid(txtSnapshotInitialCatalog) AndAlso MessageBox.Show("Snapshot SQL Database name is invalid." & Environment.NewLine & "Data will not be sent to CabinetTRACK.", _
                            "Snapshot", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) <> DialogResult.Yes Then
             tbcPanels.SelectedTab = tbcPanels.TabPages("tabDatabase")
             txtSnapshotInitialCatalog.Select()
             Return False
-        ElseIf Not ctlAC.IsControlValid(txtSnapshotTableName) Then
+        ElseIf Not mValidator.IsControlValid(txtSnapshotTableName) Then
             MessageBox.Show("Snapshot SQL Table name is invalid.", "Company", MessageBoxButtons.OK, MessageBoxIcon.Hand)
             tbcPanels.SelectedTab = tbcPanels.TabPages("tabDatabase")
             txtSnapshotTableName.Select()
@@ -109,12 +109,12 @@ Partial Public Class frmOptions
         Else
             ' User and password are only required when SQL login is used.
             If cbSnapshotUseSQLLogin.Checked Then
-                If Not ctlAC.IsControlValid(txtSnapshotSQLUser) Then
+                If Not mValidator.IsControlValid(txtSnapshotSQLUser) Then
                     MessageBox.Show("Snapshot SQL User is invalid.", "Company", MessageBoxButtons.OK, MessageBoxIcon.Hand)
                     tbcPanels.SelectedTab = tbcPanels.TabPages("tabDatabase")
                     txtSnapshotSQLUser.Select()
                     Return False
-                ElseIf Not ctlAC.IsControlValid(txtSnapshotSQLPassword) Then
+                ElseIf Not mValidator.IsControlValid(txtSnapshotSQLPassword) Then
                     MessageBox.Show("Snapshot SQL Password is invalid.", "Company", MessageBoxButtons.OK, MessageBoxIcon.Hand)
                     tbcPanels.SelectedTab = tbcPanels.TabPages("tabDatabase")
                     txtSnapshotSQLPassword.Select()
@@ -135,7 +135,7 @@ Partial Public Class frmOptions
         Return True
     End Function
 
-    Private Sub SaveCompany()
+    Private Sub SaveForm()
         App.Configuration.CoreEndpointName = Me.txtCoreEndpointName.Text
         App.Configuration.StationName = Me.txtStationName.Text
 
@@ -191,17 +191,17 @@ Partial Public Class frmOptions
             ' Buttons map to pages by name. The first three characters are replaced with "tab", so
             ' btnZebra selects tabZebra.
             Dim tp As TabPage = TryCast(FindControl(tbcPanels, "tab" & b.Name.Substring(3)), TabPage)
-            Me.ShowSelectedTabPagePart2(tp, b)
+            Me.ShowSelectedTabPage(tp, b)
         End If
     End Sub
 
-    Private Sub ShowSelectedTabPagePart2(tp As TabPage, b As System.Windows.Forms.Button)
+    Private Sub ShowSelectedTabPage(tp As TabPage, b As System.Windows.Forms.Button)
         ' Reselecting the current page does nothing, so the heading is not rewritten.
         If tp IsNot Nothing AndAlso Not tp.Equals(CurrentTabPage) Then
             Me.tbcPanels.SelectedTab = tp
             CurrentTabPage = tp
             If b Is Nothing Then
-                b = GetTabControl(tlpMenu, GetTabButton(tp))
+                b = GetTabButton(tlpMenu, GetTabButtonName(tp))
             End If
             If b IsNot Nothing Then
                 Me.lblOptionName.Text = b.Text & " Options"
@@ -211,7 +211,7 @@ Partial Public Class frmOptions
         End If
     End Sub
 
-    Private Function GetTabControl(l As TableLayoutPanel, Name As String) As Button
+    Private Function GetTabButton(l As TableLayoutPanel, Name As String) As Button
         If l Is Nothing Then Return Nothing
         Return TryCast(FindControl(l, Name), Button)
     End Function
@@ -222,18 +222,18 @@ Partial Public Class frmOptions
     ''' </summary>
     Private Function FindControl(c As Control, Name As String) As Control
         For Each ctl As Control In c.Controls
-            If (DirectCast(ctl, Control).Name = Name) Then
+            If (ctl.Name = Name) Then
                 Return ctl
             End If
         Next
         For Each ctl As Control In c.Controls
-            Dim r As Control = FindControl(DirectCast(ctl, Control), Name)
+            Dim r As Control = FindControl(ctl, Name)
             If r IsNot Nothing Then Return r
         Next
         Return Nothing
     End Function
 
-    Private Function GetTabButton(tp As TabPage) As String
+    Private Function GetTabButtonName(tp As TabPage) As String
         Return "btn" & tp.Name.Substring(3)
     End Function
 
@@ -261,17 +261,16 @@ Partial Public Class frmOptions
     ''' Opens and immediately closes a connection only to prove the string works. When the string
     ''' comes from BuildSnapshotConnectionString, failure is reported after at most 5 seconds.
     ''' </summary>
-    Private Sub UpdateRG900SerialNumberList(Filter As String)
-        Dim CurrentConnectionString As String = Filter
+    Private Sub TestSqlConnectionString(ConnectionString As String)
         Try
             Using sc As New SqlConnection
-                sc.ConnectionString = CurrentConnectionString
+                sc.ConnectionString = ConnectionString
                 sc.Open()
                 sc.Close()
             End Using
             ' A successful test makes this string the new baseline, so saving it afterwards raises
             ' no "parameters have changed" prompt.
-            _TempSnapshotConnectionString = CurrentConnectionString
+            _TempSnapshotConnectionString = ConnectionString
             MessageBox.Show("Connection succeeded",
                             "Test Connection", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As SqlException
@@ -381,11 +380,11 @@ Partial Public Class frmOptions
     Private Sub HandleUseSQLLoginChanged(sender As Object, e As EventArgs) Handles cbSnapshotUseSQLLogin.CheckedChanged
         pnlSnapshotSQLLogin.Enabled = cbSnapshotUseSQLLogin.Checked
         If cbSnapshotUseSQLLogin.Checked Then
-            ctlAC.AddNotBlank(txtSnapshotSQLUser, App.Configuration.SQLUser)
-            ctlAC.AddNotBlank(txtSnapshotSQLPassword, App.Configuration.SQLPassword)
+            mValidator.AddNotBlank(txtSnapshotSQLUser, App.Configuration.SQLUser)
+            mValidator.AddNotBlank(txtSnapshotSQLPassword, App.Configuration.SQLPassword)
         Else
-            ctlAC.RemoveControl(txtSnapshotSQLUser)
-            ctlAC.RemoveControl(txtSnapshotSQLPassword)
+            mValidator.RemoveControl(txtSnapshotSQLUser)
+            mValidator.RemoveControl(txtSnapshotSQLPassword)
         End If
     End Sub
 

@@ -82,7 +82,7 @@ Partial Public Class frmOptions
     ''' </summary>
     Private tabHidden As System.Windows.Forms.TabPage
     Private sOriginalValue As Boolean
-    Private ctlAC As RenleTro.Windows.Forms.FormValidator
+    Private mValidator As RenleTro.Windows.Forms.FormValidator
 
     ''' <summary>
     ''' The reader control field is Protected rather than Private, so forms derived from this class
