@@ -70,10 +70,10 @@ Public Class NumberPad
         End If
     End Sub
 
-    Private Sub btnClear_MouseUp(b As Object, e As System.Windows.Forms.MouseEventArgs) Handles btnClear.MouseUp
+    Private Sub btnClear_MouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles btnClear.MouseUp
         Data = ""
     End Sub
-    Private Sub btnBksp_MouseUp(b As Object, e As System.Windows.Forms.MouseEventArgs) Handles btnBksp.MouseUp
+    Private Sub btnBksp_MouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles btnBksp.MouseUp
         ' Without this check, Substring would get a length of -1 on empty text and throw.
         If Data.Length = 0 Then
             Data = ""
@@ -81,12 +81,12 @@ Public Class NumberPad
             Data = Data.Substring(0, Data.Length - 1)
         End If
     End Sub
-    Private Sub btnDecimal_MouseUp(b As Object, e As System.Windows.Forms.MouseEventArgs) Handles btnDecimal.MouseUp
+    Private Sub btnDecimal_MouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles btnDecimal.MouseUp
         If Not Data.Contains(".") Then
             Data = Data & "."
         End If
     End Sub
-    Private Sub btnNegative_MouseUp(b As Object, e As System.Windows.Forms.MouseEventArgs) Handles btnNegative.MouseUp
+    Private Sub btnNegative_MouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles btnNegative.MouseUp
         If Not Data.Contains("-") Then
             Data = "-" & Data
         Else
@@ -95,7 +95,7 @@ Public Class NumberPad
         End If
     End Sub
 
-    Private Sub btn1_Click(b As System.Object, e As System.EventArgs) Handles btn1.Click
+    Private Sub btn1_Click(sender As System.Object, e As System.EventArgs) Handles btn1.Click
 
     End Sub
 End Class

@@ -207,7 +207,7 @@ Public Class frmMainMultiple
     ''' True from PrintNextLabel until the printer's result for that label arrives.
     ''' </summary>
     Private _labelInFlight As Boolean = False
-    Private MultiPrintCSWRecs As List(Of CWSRFIDRecord) = Nothing
+    Private MultiPrintCWSRecs As List(Of CWSRFIDRecord) = Nothing
     Private _multiPrintRun As MultiPrintRun = Nothing
     ''' <summary>
     ''' Every printer result is credited to this record. It must stay the record whose label is in
@@ -270,10 +270,7 @@ Public Class frmMainMultiple
         UpdateCoreStatusBox()
         UpdateReaderStatusBox()
 
-        Dim zConfig As ZebraConfig
-        zConfig = New ZebraConfig(App.Configuration.PrinterIPAddress, False)
-
-        Printer = New PrinterControl(zConfig)
+        Printer = New PrinterControl(New ZebraConfig(App.Configuration.PrinterIPAddress, False))
         AddHandler Printer.ConnectionStatusChanged, AddressOf PrinterConnectionStatusChanged
         AddHandler Printer.LabelPrinted, AddressOf PrinterLabelPrinted
         AddHandler Printer.PrintQueueEmpty, AddressOf Admin_Print_PrintQueueEmpty
@@ -337,10 +334,10 @@ Public Class frmMainMultiple
         Dim RunNumber As String = Ctrl.Text.Trim
         ' For example, "Z1000000000" matches: a letter, then "1", then nine digits.
         If Regex.IsMatch(RunNumber, MULTI_RUNNUMBER_REGEX) Then
-            If CWSCore.LookupMultiRFIDRecord(RunNumber, MultiPrintCSWRecs, False, DateTime.MinValue) Then
+            If CWSCore.LookupMultiRFIDRecord(RunNumber, MultiPrintCWSRecs, False, DateTime.MinValue) Then
                 ' A successful lookup with no records is treated as invalid and loads nothing.
-                If MultiPrintCSWRecs IsNot Nothing AndAlso MultiPrintCSWRecs.Count > 0 Then
-                    _multiPrintRun = New MultiPrintRun(MultiPrintCSWRecs)
+                If MultiPrintCWSRecs IsNot Nothing AndAlso MultiPrintCWSRecs.Count > 0 Then
+                    _multiPrintRun = New MultiPrintRun(MultiPrintCWSRecs)
 
                     gcRunNumbers.DataSource = _multiPrintRun.Records
                     btnPrintAll.Focus()
@@ -516,14 +513,14 @@ Public Class frmMainMultiple
 
 #Region "Printer Thread"
 
-    Private Sub PrinterStatusChange(ByVal b As PrinterControl, ByVal e As PrinterControl.CtrlState)
+    Private Sub PrinterStatusChange(ByVal sender As PrinterControl, ByVal e As PrinterControl.CtrlState)
     End Sub
 
-    Private Sub PrinterConnectionStatusChanged(ByVal b As PrinterControl, ByVal e As Boolean)
+    Private Sub PrinterConnectionStatusChanged(ByVal sender As PrinterControl, ByVal e As Boolean)
 
         If InvokeRequired Then
             ' BeginInvoke queues the update on the UI thread without blocking the printer thread.
-            BeginInvoke(New PrinterControl.ConnectionStatusChangedDelegate(AddressOf PrinterConnectionStatusChanged), New Object() {b, e})
+            BeginInvoke(New PrinterControl.ConnectionStatusChangedDelegate(AddressOf PrinterConnectionStatusChanged), New Object() {sender, e})
         Else
             UpdatePrinterStatusBox()
             UpdateStationStatus()
@@ -535,14 +532,14 @@ Public Class frmMainMultiple
         'Nothing to do here
     End Sub
 
-    Private Sub PrinterLabelPrinted(ByVal b As PrinterControl, ByVal e As Boolean, ByVal z As String)
+    Private Sub PrinterLabelPrinted(ByVal sender As PrinterControl, ByVal e As Boolean, ByVal Reply As String)
 
         If InvokeRequired Then
             ' The result is handled on the UI thread, where the grid and CurrentPrintRunRecord are
             ' used.
-            BeginInvoke(New PrinterControl.LabelPrintedDelegate(AddressOf PrinterLabelPrinted), New Object() {b, e, z})
+            BeginInvoke(New PrinterControl.LabelPrintedDelegate(AddressOf PrinterLabelPrinted), New Object() {sender, e, Reply})
         Else
-            HandleSuccessfulPrint(e, z)
+            HandleSuccessfulPrint(e, Reply)
         End If
 
     End Sub
@@ -551,10 +548,10 @@ Public Class frmMainMultiple
 
 #Region "Core Client"
 
-    Private Sub CoreConnectionStatusChanged(b As Object, e As Boolean)
+    Private Sub CoreConnectionStatusChanged(sender As Object, e As Boolean)
         Try
             If Me.InvokeRequired Then
-                Me.BeginInvoke(New CoreClientControl.ConnectionStatusChangedDelegate(AddressOf CoreConnectionStatusChanged), New Object() {b, e})
+                Me.BeginInvoke(New CoreClientControl.ConnectionStatusChangedDelegate(AddressOf CoreConnectionStatusChanged), New Object() {sender, e})
             Else
                 UpdateCoreStatusBox()
             End If
@@ -564,10 +561,10 @@ Public Class frmMainMultiple
 
     End Sub
 
-    Private Sub CoreTagObservationSent(b As Object, e As Integer)
+    Private Sub CoreTagObservationSent(sender As Object, e As Integer)
         Try
             If Me.InvokeRequired Then
-                Me.BeginInvoke(New CoreClientControl.TagObservationSentDelegate(AddressOf CoreTagObservationSent), New Object() {b, e})
+                Me.BeginInvoke(New CoreClientControl.TagObservationSentDelegate(AddressOf CoreTagObservationSent), New Object() {sender, e})
             Else
                 UpdateCoreStatusBox()
             End If
@@ -577,10 +574,10 @@ Public Class frmMainMultiple
 
     End Sub
 
-    Private Sub CoreTagObservationStored(b As Object, e As Integer)
+    Private Sub CoreTagObservationStored(sender As Object, e As Integer)
         Try
             If Me.InvokeRequired Then
-                Me.BeginInvoke(New CoreClientControl.TagObservationStoredDelegate(AddressOf CoreTagObservationStored), New Object() {b, e})
+                Me.BeginInvoke(New CoreClientControl.TagObservationStoredDelegate(AddressOf CoreTagObservationStored), New Object() {sender, e})
             Else
                 UpdateCoreStatusBox()
             End If
@@ -592,10 +589,10 @@ Public Class frmMainMultiple
 
 #End Region
 
-    Private Sub OnShiftChange(b As ShiftManager)
+    Private Sub OnShiftChange(sender As ShiftManager)
         Try
             If Me.InvokeRequired Then
-                Me.BeginInvoke(New ShiftManager.OnShiftChangeDelegate(AddressOf OnShiftChange), New Object() {b})
+                Me.BeginInvoke(New ShiftManager.OnShiftChangeDelegate(AddressOf OnShiftChange), New Object() {sender})
             Else
                 ShowCurrentShift()
             End If
@@ -1050,8 +1047,8 @@ Public Class frmMainMultiple
     ''' Hand/Stop share Error's. So Exclamation maps to ICON_WARNING and Information to
     ''' ICON_INFORMATION.
     ''' </summary>
-    Private Shared Function GetIconImageIndex(b As MessageBoxIcon) As Integer
-        Select Case b
+    Private Shared Function GetIconImageIndex(eIcon As MessageBoxIcon) As Integer
+        Select Case eIcon
             Case MessageBoxIcon.Asterisk : Return ICON_INFORMATION
             Case MessageBoxIcon.Error : Return ICON_ERROR
             Case MessageBoxIcon.Warning : Return ICON_WARNING
@@ -1061,9 +1058,9 @@ Public Class frmMainMultiple
         End Select
     End Function
 
-    Private Shared Function GetDialogResultList(b As MessageBoxButtons) As List(Of DialogResult)
+    Private Shared Function GetDialogResultList(eButtons As MessageBoxButtons) As List(Of DialogResult)
         Dim liDRs As New List(Of DialogResult)
-        Select Case b
+        Select Case eButtons
             Case MessageBoxButtons.YesNoCancel
                 liDRs.Add(DialogResult.Yes)
                 liDRs.Add(DialogResult.No)
@@ -1094,8 +1091,8 @@ Public Class frmMainMultiple
     ''' Receives the enum's numeric value. Button1, Button2 and Button3 are 0, 256 and 512, which
     ''' map to list positions 0, 1 and 2.
     ''' </summary>
-    Private Shared Function GetDefaultButton(b As Integer) As Integer
-        Select Case b
+    Private Shared Function GetDefaultButton(eDefBtn As Integer) As Integer
+        Select Case eDefBtn
             Case MessageBoxDefaultButton.Button1 : Return 0
             Case MessageBoxDefaultButton.Button2 : Return 1
             Case MessageBoxDefaultButton.Button3 : Return 2
@@ -1103,8 +1100,8 @@ Public Class frmMainMultiple
         End Select
     End Function
 
-    Private Shared Function GetDialogResultText(b As DialogResult) As String
-        Select Case b
+    Private Shared Function GetDialogResultText(eResult As DialogResult) As String
+        Select Case eResult
             Case DialogResult.Abort : Return "Abort"
             Case DialogResult.Cancel : Return "Cancel"
             Case DialogResult.Ignore : Return "Ignore"
@@ -1117,10 +1114,10 @@ Public Class frmMainMultiple
         End Select
     End Function
 
-    Private Shared Function GetTextAlign(b As MessageBoxOptions) As ContentAlignment
+    Private Shared Function GetTextAlign(eOptions As MessageBoxOptions) As ContentAlignment
         ' Only the RightAlign bit is read. Other option bits, such as ServiceNotification, do not
         ' affect the panel.
-        If (b And MessageBoxOptions.RightAlign) <> 0 Then
+        If (eOptions And MessageBoxOptions.RightAlign) <> 0 Then
             Return ContentAlignment.TopRight
         Else
             Return ContentAlignment.TopLeft
