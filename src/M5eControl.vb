@@ -1132,30 +1132,30 @@ Public Class M5eControl
     ''' <summary>
     '''  Writes the 96 bit EPC (tagData) to the tag in the proximity of the reader and verifies it.
     ''' </summary>
-    ''' <param name="b">WriteTagRequest as the tag description.</param>
+    ''' <param name="Request">WriteTagRequest as the tag description.</param>
     ''' <returns></returns>
-    Private Function WriteNonSerializedEPC96(ByRef b As WriteTagRequest) As Boolean
+    Private Function WriteNonSerializedEPC96(ByRef Request As WriteTagRequest) As Boolean
         Dim Result As Boolean = True
 
         'Call write function
         Try
-            b.WriteSuccess = False
-            b.Verified = False
-            b.ErrorMsg = ""
+            Request.WriteSuccess = False
+            Request.Verified = False
+            Request.ErrorMsg = ""
 
             ' Select the tag by its TID.
             Dim MyFilter As SelectFilter = New SelectFilter(SelectContents.Tag_ID, _
                                                         False, False, 0UI, _
-                                                        96, b.TagToEncode.TagDataBytes)
+                                                        96, Request.TagToEncode.TagDataBytes)
 
             'Write the serial number's EPC into the EPC bank.
             Result = mMercuryComm.C1G2WriteMemoryBank(1UI, MemoryBank.EPC, 0UI, _
                                            MyFilter, _
-                                           DirectCast(b.TagData, EPCMemory).GetFullData, _
+                                           DirectCast(Request.TagData, EPCMemory).GetFullData, _
                                            CType(ThreadSleep, UInt16))
 
             If (Result) Then
-                b.WriteSuccess = True
+                Request.WriteSuccess = True
                 mMercuryComm.ClearTagBuffer()
                 Dim NumTagsReadExpected As Byte = 0
 
@@ -1169,13 +1169,13 @@ Public Class M5eControl
 
                 'Read the full serial number tag
                 If (Not (Result)) Then
-                    b.ErrorMsg = "ReadTagMultipleWithData: None or multiple"
+                    Request.ErrorMsg = "ReadTagMultipleWithData: None or multiple"
                     Return False
                 ElseIf (NumTagsReadExpected = 0) Then
-                    b.ErrorMsg = "ReadTagMultipleWithData: No tag detected"
+                    Request.ErrorMsg = "ReadTagMultipleWithData: No tag detected"
                     Return False
                 ElseIf (NumTagsReadExpected > 1) Then
-                    b.ErrorMsg = "ReadTagMultipleWithData: Multiple tags detected"
+                    Request.ErrorMsg = "ReadTagMultipleWithData: Multiple tags detected"
                     Return False
                 End If
 
@@ -1184,17 +1184,17 @@ Public Class M5eControl
                 Result = mMercuryComm.GetTagsInBuffer(MetaDataFlags.TID, TagList)
 
                 If (Not (Result)) Then
-                    b.ErrorMsg = "GetTagsInBuffer: No tag details"
+                    Request.ErrorMsg = "GetTagsInBuffer: No tag details"
                     Return False
                 End If
 
                 If ((TagList Is Nothing) OrElse (TagList.Count = 0)) Then
-                    b.ErrorMsg = "GetTagsInBuffer: No tag detected"
+                    Request.ErrorMsg = "GetTagsInBuffer: No tag detected"
                     Return False ' TagList can be empty if the reader cannot see any tags.
                 End If
 
                 If (TagList.Count > 1) Then
-                    b.ErrorMsg = "GetTagsInBuffer: Multiple tags detected."
+                    Request.ErrorMsg = "GetTagsInBuffer: Multiple tags detected."
                     Return False
                 End If
 
@@ -1202,17 +1202,17 @@ Public Class M5eControl
                 ' equals the requested encoding.
                 Result = False
                 Dim VerifyTag As RFIDTag = TagList(0)
-                If (VerifyTag.TagDataHexString = b.TagToEncode.TagDataHexString) Then
-                    If (b.TagData.GetHexStringFull = VerifyTag.FullEPCHexString) Then
-                        b.Verified = True
+                If (VerifyTag.TagDataHexString = Request.TagToEncode.TagDataHexString) Then
+                    If (Request.TagData.GetHexStringFull = VerifyTag.FullEPCHexString) Then
+                        Request.Verified = True
                         Result = True
                     Else
-                        b.ErrorMsg = "Tag Programming Error"
-                        b.WriteSuccess = False
+                        Request.ErrorMsg = "Tag Programming Error"
+                        Request.WriteSuccess = False
                     End If
                 Else
                     'The possibility exists that while performing the write to the selected tag that someone replaced the tag.
-                    b.ErrorMsg = "Out of Range Tag"
+                    Request.ErrorMsg = "Out of Range Tag"
                 End If
             End If
 
@@ -1220,7 +1220,7 @@ Public Class M5eControl
 
         Catch ex As Exception
             'Write operation failed - but not fatally
-            b.ErrorMsg = "C1G2WriteMemoryBank"
+            Request.ErrorMsg = "C1G2WriteMemoryBank"
             Return False
         End Try
 

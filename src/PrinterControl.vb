@@ -364,9 +364,7 @@ Public Class PrinterControl
                         Select Case indexRes
                             Case 0 'ShutdownEvent
                             Case 1 'mEventQueue.WaitDequeue
-                            ' 258 is the value of WaitHandle.WaitTimeout, the return from
-                            ' WaitAny when nothing was signalled within the timeout.
-                            Case 258 'WaitTimeout
+                            Case WaitHandle.WaitTimeout
                                 ' mPrinter is non-null here because IsConnected was True on
                                 ' this pass.
                                 If Not mPrinter.GetHostId(sId) Then ' Check Printer Connection
