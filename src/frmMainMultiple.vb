@@ -978,7 +978,7 @@ Public Class frmMainMultiple
         SetButtons(_messageBoxButtons, _messageBoxDefaultButton)
     End Sub
 
-    Private Sub MesagePanelButtonClick(sender As Object, e As EventArgs) Handles btnPrintStatusCancel.Click, btnPrintStatusOK.Click, btnPrintStatusResume.Click
+    Private Sub MessagePanelButtonClick(sender As Object, e As EventArgs) Handles btnPrintStatusCancel.Click, btnPrintStatusOK.Click, btnPrintStatusResume.Click
         ' SetButtons stores the button's DialogResult, so this reads the label shown, not the
         ' control's name.
         Dim Result As DialogResult = DirectCast(sender, SimpleButton).DialogResult
